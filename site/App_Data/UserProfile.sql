@@ -1,0 +1,4 @@
+CREATE TABLE UserProfile (
+    UserCode TEXT PRIMARY KEY,
+    ResetPwdReminderDate TEXT
+);
