@@ -46,7 +46,8 @@ Partial Class Common_PasswordExpiredAlert
             If objuserprofile.SaveResetPwdReminder(CInt(Val(cmbDays.Value)), CStr(Me.Session("UserCode"))) Then
                 ' Md from the query string picks the module, and "../" climbs out of Common. No
                 ' redirect happens when the save returns False.
-                Response.Redirect("../" & objgenfunction.RedirectModule(Me.Request("Md"), ""))
+                Response.Redirect("../" & objgenfunction.RedirectModule(Me.Request("Md"), ""), False)
+                ApplicationInstance.CompleteRequest()
             End If
 
         Catch ex As Exception
